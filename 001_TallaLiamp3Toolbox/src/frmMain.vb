@@ -529,10 +529,10 @@ Public Class frmMain
 						sTemp = xtrReader.ReadString()
 						' A Type text that matches neither name leaves RenameType at its default
 						' value.
-						If sTemp = RenameType.FileName.ToString Then
-							_customRename(i).RenameType = RenameType.FileName
-						ElseIf sTemp = RenameType.ID3Tag.ToString Then
-							_customRename(i).RenameType = RenameType.ID3Tag
+						If sTemp = RenameType.renameAbsolute.ToString Then
+							_customRename(i).RenameType = RenameType.renameAbsolute
+						ElseIf sTemp = RenameType.renameAllPosibilites.ToString Then
+							_customRename(i).RenameType = RenameType.renameAllPosibilites
 						End If
 						' </Type>
 						xtrReader.ReadEndElement()
@@ -942,7 +942,7 @@ Public Class frmMain
 			Try
 				' An empty database name or server name leaves strConnectionString as Nothing. The
 				' catch below has its own message for the "Connection string is empty!" exception.
-				If _regAllSuperID3.SelectedDatabaseType = DatabaseType.Access Then
+				If _regAllSuperID3.SelectedDatabaseType = DatabaseType.dbAccess Then
 					If _regAllSuperID3.DatabaseName.Trim.Length > 0 Then
 						' DatabasePath and DatabaseName are joined directly, so the path must end
 						' with a separator: "C:\Data\" and "music.mdb" give C:\Data\music.mdb.
@@ -950,13 +950,13 @@ Public Class frmMain
 							"Data Source=" & _regAllSuperID3.DatabasePath & _regAllSuperID3.DatabaseName & ";"
 					End If
 					_dbMP3Database = New MP3Database(strConnectionString, MP3DatabaseType.Access)
-				ElseIf _regAllSuperID3.SelectedDatabaseType = DatabaseType.SqlServer Then
+				ElseIf _regAllSuperID3.SelectedDatabaseType = DatabaseType.dbSQLServer Then
 					If _regAllSuperID3.SQLServerName.Trim.Length > 0 Then
-						If _regAllSuperID3.SelectedAuthenticationType = AuthenticationType.Windows Then
+						If _regAllSuperID3.SelectedAuthenticationType = AuthenticationType.authWindows Then
 							' The SQL Server catalog name is fixed as MusicCatalog.
 							strConnectionString = "Data Source=" & _regAllSuperID3.SQLServerName & ";Initial Catalog=MusicCatalog;" & _
 								"Integrated Security=SSPI;"
-						ElseIf _regAllSuperID3.SelectedAuthenticationType = AuthenticationType.SQL Then
+						ElseIf _regAllSuperID3.SelectedAuthenticationType = AuthenticationType.authSQL Then
 							Dim asString(6) As String
 							asString(0) = "Data Source="
 							asString(1) = _regAllSuperID3.SQLServerName
@@ -1015,6 +1015,13 @@ Public Class frmMain
 		innowsWebService.Credentials = New NetworkCredential("<service-user>", "<service-password>")
 		_regAllSuperID3 = New RegistryOperations
 		_regAllSuperID3.LoadRegistryValues()
+		' With no stored path, a default next to the executable is set and nothing is loaded. The
+		' rules are saved there on closing, also when the login below closes the form.
+		If _regAllSuperID3.CustomRenameTypePath.Trim = "" Then
+			_regAllSuperID3.CustomRenameTypePath = Application.StartupPath & "\" & "CustomRename.xml"
+		Else
+			LoadXMLRenameOptions(_regAllSuperID3.CustomRenameTypePath)
+		End If
 
 		If _regAllSuperID3.EmailAddress.Trim.Length > 0 And _regAllSuperID3.SerialNumber.Trim.Length > 0 Then
 			_iLoginID = innowsWebService.UserLogin(_regAllSuperID3.EmailAddress, _regAllSuperID3.SerialNumber, _sProductID)
@@ -1046,13 +1053,6 @@ Public Class frmMain
 			_iFreeVersionCounter = innowsWebService.UserFreeVersionCounter(_regAllSuperID3.EmailAddress, _regAllSuperID3.SerialNumber)
 		End If
 
-		' With no stored path, a default next to the executable is set and nothing is loaded. The
-		' rules are saved there on closing.
-		If _regAllSuperID3.CustomRenameTypePath.Trim = "" Then
-			_regAllSuperID3.CustomRenameTypePath = Application.StartupPath & "\" & "CustomRename.xml"
-		Else
-			LoadXMLRenameOptions(_regAllSuperID3.CustomRenameTypePath)
-		End If
 	End Sub
 
 	Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing

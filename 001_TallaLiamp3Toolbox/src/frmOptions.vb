@@ -27,21 +27,21 @@ Public Class frmOptions
         ' The options are set only for values supplied by the caller. With a fresh
         ' RegistryOperations, the constructor checks no radio button.
         If (IsNothing(regAllValues) = False) Then
-            If _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.MicrosoftAccess Then
+            If _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.dbAccess Then
                 optAccess.Checked = True
                 optSQLServer.Checked = False
                 tabDatabaseTypes.SelectedTab = tabAccess
-            ElseIf _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.SQLServer Then
+            ElseIf _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.dbSQLServer Then
                 optAccess.Checked = False
                 optSQLServer.Checked = True
                 tabDatabaseTypes.SelectedTab = tabSQLServer
                 ' The authentication buttons are set only for SQL Server. The user and password
                 ' boxes start disabled and are enabled only by
                 ' optSQLAuthentication_CheckedChanged.
-                If _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.Windows Then
+                If _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.authWindows Then
                     optWindowsAuthentication.Checked = True
                     optSQLAuthentication.Checked = False
-                ElseIf _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.SQLServer Then
+                ElseIf _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.authSQL Then
                     optWindowsAuthentication.Checked = False
                     optSQLAuthentication.Checked = True
                 End If 'End Windows Authentication Setting 
@@ -54,9 +54,9 @@ Public Class frmOptions
 
         ' Branches on SelectedDatabaseType, which the radio handlers have already set, not on the
         ' radio buttons themselves.
-        If _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.MicrosoftAccess Then 'Access
+        If _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.dbAccess Then 'Access
             If (textboxDatabasePath.Text.Trim.Length > 0 And textboxDatabaseName.Text.Trim.Length > 0) Then
-                _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.Windows
+                _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.authWindows
                 _regAllValuesTemp.SQLUserID = ""
                 _regAllValuesTemp.SQLUserPassword = ""
                 ' Leaves exactly one trailing backslash. Both "C:\Music" and "C:\Music\\" become
@@ -67,12 +67,12 @@ Public Class frmOptions
                 MessageBox.Show("The database directory and name must not be empty!", "An Error Occurred", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return False
             End If
-        ElseIf _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.SQLServer Then 'SQL Server
+        ElseIf _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.dbSQLServer Then 'SQL Server
             If textboxSQLServerName.Text.Trim.Length > 0 Then
-                If _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.Windows Then 'Windows Authentication
+                If _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.authWindows Then 'Windows Authentication
                     _regAllValuesTemp.SQLUserID = ""
                     _regAllValuesTemp.SQLUserPassword = ""
-                ElseIf _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.SQLServer Then 'SQL Authentication
+                ElseIf _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.authSQL Then 'SQL Authentication
                     If textboxSQLUserId.Text.Trim.Length > 0 And textboxSQLPassword.Text.Trim.Length > 0 Then
                         _regAllValuesTemp.SQLUserID = textboxSQLUserId.Text.Trim
                         _regAllValuesTemp.SQLUserPassword = textboxSQLPassword.Text.Trim
@@ -158,11 +158,11 @@ Public Class frmOptions
         End If
 
         'Database Settings
-        If _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.MicrosoftAccess Then
+        If _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.dbAccess Then
             textboxDatabasePath.Text = _regAllValuesTemp.DatabasePath
             textboxDatabaseName.Text = _regAllValuesTemp.DatabaseName
-        ElseIf _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.SQLServer Then
-            If _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.SQLServer Then
+        ElseIf _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.dbSQLServer Then
+            If _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.authSQL Then
                 textboxSQLUserId.Text = _regAllValuesTemp.SQLUserID
                 textboxSQLPassword.Text = _regAllValuesTemp.SQLUserPassword
             End If
@@ -229,23 +229,23 @@ Public Class frmOptions
     ''' last.
     ''' </summary>
     Private Sub optSQLServer_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optSQLServer.CheckedChanged
-        _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.SQLServer
+        _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.dbSQLServer
     End Sub
 
     Private Sub optAccess_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optAccess.CheckedChanged
-        _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.MicrosoftAccess
+        _regAllValuesTemp.SelectedDatabaseType = Core.DatabaseType.dbAccess
     End Sub
 
     Private Sub optWindowsAuthentication_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optWindowsAuthentication.CheckedChanged
         textboxSQLUserId.Enabled = False
         textboxSQLPassword.Enabled = False
-        _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.Windows
+        _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.authWindows
     End Sub
 
     Private Sub optSQLAuthentication_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optSQLAuthentication.CheckedChanged
         textboxSQLUserId.Enabled = True
         textboxSQLPassword.Enabled = True
-        _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.SQLServer
+        _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.authSQL
     End Sub
 
     Private Sub buttonBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonBrowse.Click
@@ -256,7 +256,7 @@ Public Class frmOptions
         dlgSelectFolder.Title = "Browse for directory..."
         dlgSelectFolder.NewUI = False
         dlgSelectFolder.ShowStatus = False
-        textboxDatabasePath.Text = dlgSelectFolder.Browse(Core.FolderBrowser.START_LOCATION.Desktop)
+        textboxDatabasePath.Text = dlgSelectFolder.Browse(Core.FolderBrowser.START_LOCATION.CSIDL_DESKTOP)
     End Sub
 
     Private Sub buttonApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonApply.Click
@@ -315,12 +315,12 @@ Public Class frmOptions
 
 
         If textboxSQLServerName.Text.Trim.Length > 0 Then
-            If _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.Windows Then
+            If _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.authWindows Then
                 ' Connects to master because MusicCatalog may not exist yet. Server name and
                 ' credentials come from the values last saved by OK or Apply, not from the text
                 ' boxes. The data directory, in contrast, is read straight from its text box.
                 strConnection = "Data Source=" & _regAllValuesTemp.SQLServerName & ";Initial Catalog=master;Integrated Security=SSPI;"
-            ElseIf _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.SQLServer Then
+            ElseIf _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.authSQL Then
                 strConnection = "Data Source=" & _regAllValuesTemp.SQLServerName & ";Initial Catalog=master;User ID=" & _regAllValuesTemp.SQLUserID & ";Password=" & _regAllValuesTemp.SQLUserPassword & ";"
             End If
             ' An existing MusicCatalog is dropped with all its data before it is created again.
@@ -448,7 +448,7 @@ Public Class frmOptions
             iLength = _sServiceDirectories.GetUpperBound(0) + 1
         End If
 
-        sServiceDirectory = dlgSelectService.Browse(Core.FolderBrowser.START_LOCATION.Desktop)
+        sServiceDirectory = dlgSelectService.Browse(Core.FolderBrowser.START_LOCATION.CSIDL_DESKTOP)
         ' A blank result adds nothing.
         If sServiceDirectory.Trim.Length > 0 Then
             ' Grows the array by one and keeps the existing entries. With 3 entries the new upper

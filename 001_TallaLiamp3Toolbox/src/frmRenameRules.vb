@@ -65,9 +65,9 @@ Public Class frmRenameRules
             For Each customRename In Me._customRenameTemp
                 sTemp(0) = customRename.RenameFrom
                 sTemp(1) = customRename.RenameTo
-                If customRename.RenameType = Core.RenameType.AbsoluteRename Then
+                If customRename.RenameType = Core.RenameType.renameAbsolute Then
                     sTemp(2) = "(absolute rename)"
-                ElseIf customRename.RenameType = Core.RenameType.AllPossibilityRename Then
+                ElseIf customRename.RenameType = Core.RenameType.renameAllPosibilites Then
                     sTemp(2) = "(all possibility rename)"
                 End If
                 Dim lvwitem As New ListViewItem(sTemp)
@@ -112,9 +112,9 @@ Public Class frmRenameRules
                 sTemp(0) = Me._customRenameTemp(iIndex).RenameFrom
                 sTemp(1) = Me._customRenameTemp(iIndex).RenameTo
 
-                If Me._customRenameTemp(iIndex).RenameType = Core.RenameType.AbsoluteRename Then
+                If Me._customRenameTemp(iIndex).RenameType = Core.RenameType.renameAbsolute Then
                     sTemp(2) = "(absolute rename)"
-                ElseIf Me._customRenameTemp(iIndex).RenameType = Core.RenameType.AllPossibilityRename Then
+                ElseIf Me._customRenameTemp(iIndex).RenameType = Core.RenameType.renameAllPosibilites Then
                     sTemp(2) = "(all possibility rename)"
                 End If
 
@@ -146,9 +146,9 @@ Public Class frmRenameRules
 
             sTemp(0) = Me._customRenameTemp(iUpperBound).RenameFrom
             sTemp(1) = Me._customRenameTemp(iUpperBound).RenameTo
-            If Me._customRenameTemp(iUpperBound).RenameType = Core.RenameType.AbsoluteRename Then
+            If Me._customRenameTemp(iUpperBound).RenameType = Core.RenameType.renameAbsolute Then
                 sTemp(2) = "(absolute rename)"
-            ElseIf Me._customRenameTemp(iUpperBound).RenameType = Core.RenameType.AllPossibilityRename Then
+            ElseIf Me._customRenameTemp(iUpperBound).RenameType = Core.RenameType.renameAllPosibilites Then
                 sTemp(2) = "(all possibility rename)"
             End If
 
