@@ -1,0 +1,27 @@
+#!/usr/bin/env bash
+# Builds everything and runs all tests under Mono and Xvfb, with the web-service stand-in on
+# 127.0.0.1 and a registry of their own; ends with the line "N passed, N failed".
+set -e
+root=$(cd "$(dirname "$0")/.." && pwd)
+bash "$root/scripts/setup.sh"
+
+work=$(mktemp -d)
+port=$((20000 + RANDOM % 20000))
+mono "$root/stubs/WebServices/bin/Debug/net48/WebServices.exe" "$port" "$work/reports.txt" > "$work/webservices.log" &
+stub=$!
+trap 'kill $stub 2>/dev/null; rm -rf "$work"' EXIT
+export MONO_IOMAP=all http_proxy=http://127.0.0.1:$port MONO_REGISTRY_PATH="$work/registry" \
+   FONTCONFIG_FILE="$root/scripts/fonts.conf" TOOLBOX_REPORTS="$work/reports.txt"
+
+runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+status=0
+xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" \
+   "$root"/00*/tests/bin/Debug/net48/*.Tests.dll -parallel none -noshadow -xml "$work/results.xml" || status=$?
+python3 - "$work/results.xml" <<'PY'
+import sys, xml.etree.ElementTree as tree
+assemblies = tree.parse(sys.argv[1]).getroot().findall("assembly")
+passed = sum(int(a.get("passed", 0)) for a in assemblies)
+failed = sum(int(a.get("failed", 0)) + int(a.get("errors", 0)) for a in assemblies)
+print(f"{passed} passed, {failed} failed")
+PY
+exit $status
