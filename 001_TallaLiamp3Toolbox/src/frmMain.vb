@@ -1115,7 +1115,7 @@ Public Class frmMain
 					OnRenameComplete()
 					Exit Sub
 				End If
-				renameCounter = renameCounter + iFileCount
+				renameCounter = iFileCount
 			End If
 
 			labelAddedID3Actual.Text = "0"

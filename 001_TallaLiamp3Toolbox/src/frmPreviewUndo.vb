@@ -45,7 +45,7 @@ Public Class frmPreviewUndo
             Exit Sub
         Else
             ' The whole selection is counted here, before any file is renamed.
-            frmParent.renameCounter += listviewRename.CheckedItems.Count
+            frmParent.renameCounter = listviewRename.CheckedItems.Count
         End If
 
         Dim actualItem As ListViewItem

@@ -102,7 +102,7 @@ Public Class frmRenameRules
         Dim iIndex As Int32
         Dim sTemp(3) As String
         If Me.listviewCustomRename.SelectedIndices.Count > 0 Then
-            iIndex = Me.listviewCustomRename.SelectedIndices(0) + 1
+            iIndex = Me.listviewCustomRename.SelectedIndices(0)
             Dim frm As New frmCustomRename(_customRenameTemp(iIndex))
 
             ' The array slot is written only on OK, so cancelling the editor leaves the rule
@@ -119,7 +119,7 @@ Public Class frmRenameRules
                 End If
 
                 Dim lvwitem As New ListViewItem(sTemp)
-                Me.listviewCustomRename.Items(iIndex - 1) = lvwitem
+                Me.listviewCustomRename.Items(iIndex) = lvwitem
             End If
 
         End If
@@ -131,9 +131,9 @@ Public Class frmRenameRules
         If Me._customRenameTemp Is Nothing Then
             iUpperBound = 0
         Else
-            ' The next free slot is one past the current upper bound. For example, rules in 0..2
-            ' give slot 3.
-            iUpperBound = Me._customRenameTemp.GetUpperBound(0) + 1
+            ' The next rule belongs at the rule count. For example, rules in 0..2 give slot 3, and
+            ' an emptied list (one slot holding Nothing) gives slot 0.
+            iUpperBound = Me._iCustomRenameCount
         End If
 
         Dim customRename As New Core.CustomRenameType
@@ -166,7 +166,7 @@ Public Class frmRenameRules
         Dim iIndex2 As Int32 = 0
         Dim tmpArray() As Core.CustomRenameType
         If Me.listviewCustomRename.SelectedIndices.Count > 0 Then
-            iIndex = Me.listviewCustomRename.SelectedIndices(0) + 1
+            iIndex = Me.listviewCustomRename.SelectedIndices(0)
 
             Dim iUpperBound As Int32 = Me._customRenameTemp.GetUpperBound(0)
             ReDim tmpArray(iUpperBound)
@@ -192,7 +192,7 @@ Public Class frmRenameRules
                 Me.buttonCustomRenameEdit.Enabled = False
                 Me.buttonCustomRenameDelete.Enabled = False
             End If
-            Me.listviewCustomRename.Items.RemoveAt(iIndex - 1)
+            Me.listviewCustomRename.Items.RemoveAt(iIndex)
             Me._iCustomRenameCount = Me.listviewCustomRename.Items.Count.ToString
 
 

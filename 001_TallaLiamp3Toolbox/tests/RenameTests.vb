@@ -1,13 +1,22 @@
 Imports TallaLia.mp3Toolbox.Library
 
 ''' <summary>
-''' Jobs 2 and 3: renaming and tagging a folder, behind the licence check (frmMain is built
-''' without its Load, which logs in).
+''' Jobs 2 and 3: renaming and tagging a folder, behind the licence check.
 ''' </summary>
 Public Class RenameTests
 
+    ''' <summary>
+    ''' frmMain without its Load, which logs in to the licensing service.
+    ''' </summary>
+    Private Class MainBehindLicence
+        Inherits frmMain
+
+        Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        End Sub
+    End Class
+
     Friend Shared Function NewMainForm(ByVal bPreview As Boolean) As frmMain
-        Dim frm As New frmMain
+        Dim frm As New MainBehindLicence
         frm.RegistryInfo = New RegistryOperations
         frm.RegistryInfo.EnablePreview = bPreview
         frm.RegistryInfo.Logging = CheckState.Checked
