@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
-# Builds everything and runs all tests under Mono and Xvfb, with the web-service stand-in on
-# 127.0.0.1 and a registry of their own; ends with the line "N passed, N failed".
+# Builds everything and runs all tests under Mono and Xvfb, with the web-service and SQL Server
+# stand-ins on 127.0.0.1 and a registry of their own; ends with the line "N passed, N failed".
 set -e
 root=$(cd "$(dirname "$0")/.." && pwd)
 bash "$root/scripts/setup.sh"
@@ -9,8 +9,10 @@ work=$(mktemp -d)
 port=$((20000 + RANDOM % 20000))
 mono "$root/stubs/WebServices/bin/Debug/net48/WebServices.exe" "$port" "$work/reports.txt" > "$work/webservices.log" &
 stub=$!
-trap 'kill $stub 2>/dev/null; rm -rf "$work"' EXIT
-export MONO_IOMAP=all http_proxy=http://127.0.0.1:$port MONO_REGISTRY_PATH="$work/registry" \
+mono "$root/stubs/SqlServer/bin/Debug/net48/SqlServer.exe" $((port + 1)) > "$work/sqlserver.log" &
+sql=$!
+trap 'kill $stub $sql 2>/dev/null; rm -rf "$work"' EXIT
+export TOOLBOX_SQL_SERVER=127.0.0.1,$((port + 1)) MONO_IOMAP=all http_proxy=http://127.0.0.1:$port MONO_REGISTRY_PATH="$work/registry" \
    FONTCONFIG_FILE="$root/scripts/fonts.conf" TOOLBOX_REPORTS="$work/reports.txt"
 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)

@@ -6,10 +6,13 @@ Imports System.Reflection
 ''' </summary>
 Friend Module Dialogs
 
-    Friend Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T))
+    ''' <summary>
+    ''' Answers the first dialog of type T, with that title where one is given, that shows.
+    ''' </summary>
+    Friend Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T), Optional ByVal sTitle As String = Nothing)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                   Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) sTitle Is Nothing OrElse f.Text = sTitle)
                                    If frm IsNot Nothing AndAlso frm.Visible Then
                                        timer.Dispose()
                                        answer(frm)
@@ -17,6 +20,19 @@ Friend Module Dialogs
                                End Sub
         timer.Start()
     End Sub
+
+    ''' <summary>
+    ''' Closes the message box with that title when it shows, and keeps its text.
+    ''' </summary>
+    Friend Function WhenMessageShown(ByVal sTitle As String) As List(Of String)
+        Dim asMessages As New List(Of String)
+        WhenShown(Of Form)(Sub(box)
+                               ' Mono's message box draws its text, kept in a field of its own.
+                               asMessages.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                               box.Close()
+                           End Sub, sTitle)
+        Return asMessages
+    End Function
 
     ''' <summary>
     ''' Calls one of frmMain's private methods, such as LoadXMLRenameOptions.

@@ -9,11 +9,18 @@ Public Class TrialTests
     Friend Shared Sub PressRename(ByVal frm As frmMain, ByVal sFolder As String)
         frm.textboxSourceRenameDirectory.Text = sFolder
         frm.buttonRename.PerformClick()
+        WaitFor(Function() frm.buttonRename.Enabled)
+    End Sub
+
+    ''' <summary>
+    ''' Lets the form work until the walk it started on the thread pool is done.
+    ''' </summary>
+    Friend Shared Sub WaitFor(ByVal done As Func(Of Boolean))
         Dim dtUntil As DateTime = DateTime.Now.AddSeconds(30)
         Do
             Application.DoEvents()
             Threading.Thread.Sleep(20)
-        Loop Until frm.buttonRename.Enabled Or DateTime.Now > dtUntil
+        Loop Until done() Or DateTime.Now > dtUntil
     End Sub
 
     <Fact>
