@@ -198,7 +198,7 @@ Public Class InnoTag
     '---------------------------------
 
     Private _coreComment As String = "Renamed By www.tagrenamer.example"
-    Private readonlyStat As ReadOnlyMode
+    Private readonlyStat As ReadOnlyMode = ReadOnlyMode.Skip
     Private _bWasReadOnly As Boolean = False
     Private _bFileWasRenamed As Boolean = False
     Private _bFileWasTagged As Boolean = False

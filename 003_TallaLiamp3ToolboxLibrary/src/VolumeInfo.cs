@@ -34,7 +34,7 @@ namespace TallaLia.mp3Toolbox.Library
          {
             if ( VolumeType != VolumeTypes.UNC )
                throw new InvalidVolumeTypeException();
-            return _uriPath.LocalPath;
+            return @"\\" + _uriPath.Host + Uri.UnescapeDataString( _uriPath.AbsolutePath ).Replace( '/', '\\' );
          }
       }
    }
