@@ -2,7 +2,7 @@ Imports Interop.ID3COM
 
 ''' <summary>
 ''' Folders and MP3 files that the tests write: MPEG 1 layer III frames at 128 kbit/s, 44.1 kHz,
-''' joint stereo, with the tags given.
+''' joint stereo, with an ID3v1 tag of the values given.
 ''' </summary>
 Public Module TestFiles
 
@@ -27,7 +27,6 @@ Public Module TestFiles
             oTag.Title = sTitle
             oTag.Album = sAlbum
             oTag.SaveV1Tag()
-            oTag.SaveV2Tag()
         End If
         Return sFile
     End Function
