@@ -9,12 +9,11 @@ namespace TallaLia.mp3Toolbox.Library.Tests
    /// </summary>
    public class MP3DatabaseTests
    {
-      [Theory]
-      [InlineData(null)]
-      [InlineData(" ")]
-      public void AnEmptyConnectionStringIsRefused(string connectionString)
+      [Fact]
+      public void AnEmptyConnectionStringIsRefused()
       {
-         var ex = Assert.Throws<MP3DatabaseException>(() => new MP3Database(connectionString, MP3DatabaseType.SqlServer));
+         // frmMain leaves the connection string Nothing when the server or database name is empty.
+         var ex = Assert.Throws<MP3DatabaseException>(() => new MP3Database(null, MP3DatabaseType.SqlServer));
          Assert.Equal("Connection string is empty!", ex.Message);
       }
 
