@@ -1,5 +1,5 @@
 #!/usr/bin/env bash
-# Starts the program: builds it if needed, starts the web-service and SQL Server stand-ins on
+# Starts the program: builds what changed, starts the web-service and SQL Server stand-ins on
 # 127.0.0.1 and runs the program under Mono, on $DISPLAY or under Xvfb when there is none.
 #   TOOLBOX_WS_PORT  the web-service stand-in's port (18080)
 #   TOOLBOX_SQL_PORT the SQL Server stand-in's port (14330): server name "127.0.0.1,14330"
@@ -7,7 +7,7 @@
 set -e
 root=$(cd "$(dirname "$0")/.." && pwd)
 exe="$root/001_TallaLiamp3Toolbox/src/bin/Debug/net48/TallaLiamp3Toolbox.exe"
-[ -f "$exe" ] && command -v mono >/dev/null || bash "$root/scripts/setup.sh"
+bash "$root/scripts/setup.sh"
 
 port=${TOOLBOX_WS_PORT:-18080}
 mono "$root/stubs/WebServices/bin/Debug/net48/WebServices.exe" "$port" "${TOOLBOX_REPORTS:-$HOME/TallaLiamp3Toolbox-reports.txt}" &
