@@ -16,7 +16,8 @@ trap 'kill $stub $sql 2>/dev/null; rm -rf "$work"' EXIT
 export TOOLBOX_SQL_SERVER=127.0.0.1,$((port + 1)) MONO_IOMAP=all http_proxy=http://127.0.0.1:$port \
    FONTCONFIG_FILE="$root/scripts/fonts.conf" TOOLBOX_REPORTS="$work/reports.txt"
 
-runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 status=0
 # Mono keeps the registry under $HOME/.mono/registry: the tests get a home of their own.
 mkdir "$work/home"
