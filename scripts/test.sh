@@ -19,9 +19,10 @@ export TOOLBOX_SQL_SERVER=127.0.0.1,$((port + 1)) MONO_IOMAP=all http_proxy=http
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 status=0
-# Mono keeps the registry under $HOME/.mono/registry: the tests get a home of their own.
-mkdir "$work/home"
-HOME="$work/home" xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" \
+# Mono keeps the registry under $HOME/.mono/registry: the tests get a home of their own, and
+# the folders they write go with it.
+mkdir "$work/home" "$work/tmp"
+HOME="$work/home" TMPDIR="$work/tmp" xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" \
    "$root"/00*/tests/bin/Debug/net48/*.Tests.dll -parallel none -noshadow -xml "$work/results.xml" || status=$?
 python3 - "$work/results.xml" <<'PY'
 import sys, xml.etree.ElementTree as tree
