@@ -15,7 +15,7 @@ namespace Interop.ID3COM
       string Album { get; set; }
       string Comment { get; set; }
       byte Track { get; set; }
-      byte Genre { get; set; }
+      byte Genre { get; }
       void SaveV1Tag();
       void SaveV2Tag();
       void StripV1Tag();
@@ -32,7 +32,7 @@ namespace Interop.ID3COM
       public string Comment { get; set; }
       public byte Track { get; set; }
       /// <summary>The ID3v1 genre number, 255 for none.</summary>
-      public byte Genre { get; set; }
+      public byte Genre { get; private set; }
       public bool HasV1Tag { get { return _bV1; } }
       public bool HasV2Tag { get { return _bV2; } }
 
