@@ -974,8 +974,7 @@ Public Class frmMain
 
 				' The walk is queued only after the database object was created, so a constructor
 				' exception leaves the controls enabled and nothing is walked. OnCatalogComplete
-				' re-enables the controls disabled here.
-				ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf walkerStarter.Walk))
+				' re-enables the controls disabled here, which are disabled before the walk is queued.
 				menuFileOpenUndo.Enabled = False
 				menuFileSaveLog.Enabled = False
 				menuToolsOptions.Enabled = False
@@ -984,6 +983,7 @@ Public Class frmMain
 				buttonCatalog.Enabled = False
 				checkboxRecurseCatalog.Enabled = False
 				textboxSourceCatalogDirectory.Enabled = False
+				ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf walkerStarter.Walk))
 
 			Catch mp3Exceptions
 				' Errors are mapped by exact message text, so these strings must match the ones
@@ -1129,7 +1129,6 @@ Public Class frmMain
 				End If
 			End If
 
-			ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf walkerRename.Walk))
 			menuFileOpenUndo.Enabled = False
 			menuFileSaveLog.Enabled = False
 			menuToolsOptions.Enabled = False
@@ -1139,6 +1138,9 @@ Public Class frmMain
 			buttonRename.Enabled = False
 			checkboxRecurseRename.Enabled = False
 			textboxSourceRenameDirectory.Enabled = False
+			' Queued last, so a walk that ends at once cannot re-enable the controls before
+			' they are disabled.
+			ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf walkerRename.Walk))
 		Else
 			MessageBox.Show("No source directory was specified!", "Please fix!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 		End If
