@@ -29,7 +29,7 @@ Partial Class frmAbout
         Me.labelProduct.Name = "labelProduct"
         Me.labelProduct.Size = New System.Drawing.Size(264, 24)
         Me.labelProduct.TabIndex = 0
-        Me.labelProduct.Text = "TallaLia mp3 Toolbox"
+        Me.labelProduct.Text = "Soundware mp3Toolbox"
         Me.labelProduct.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'labelVersion
