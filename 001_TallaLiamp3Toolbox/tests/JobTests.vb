@@ -38,6 +38,7 @@ Public Class JobTests
     Public Sub UndoRenamesBackAndRestoresTheTags()
         Dim sFolder As String = NewFolder()
         WriteMp3(sFolder, "queen - bijou.mp3", "queen", "bijou", "innuendo")
+        WriteMp3(sFolder, "01 - the beatles - let it be.mp3")
         Environment.CurrentDirectory = sFolder
         Dim frm As frmMain = RenameTests.NewMainForm(False)
         RenameTests.WalkFolder(frm, sFolder)
@@ -46,13 +47,18 @@ Public Class JobTests
         frm.openfiledialogOpenUndo.FileName = Directory.GetFiles(sFolder, "*.undo").Single()
         AcceptFileDialog("Open")
         WhenShown(Of frmPreviewUndo)(Sub(undo)
-                                         undo.listviewRename.Items(0).Checked = True
+                                         For Each item As ListViewItem In undo.listviewRename.Items
+                                             item.Checked = True
+                                         Next
                                          undo.buttonOK.PerformClick()
                                      End Sub)
         frm.menuFileOpenUndo.PerformClick()
 
         Dim oTag = ReadTag(Path.Combine(sFolder, "queen - bijou.mp3"))
         Assert.Equal({"queen", "bijou", "innuendo"}, {oTag.Artist, oTag.Title, oTag.Album})
+        Dim sUntagged As String = Path.Combine(sFolder, "01 - the beatles - let it be.mp3")
+        Assert.True(File.Exists(sUntagged))
+        Assert.False(ReadTag(sUntagged).HasV1Tag)
     End Sub
 
     <Fact>
@@ -143,7 +149,7 @@ Public Class JobTests
         frm.Show()
         Dim sAbout As String = Nothing
         WhenShown(Of frmAbout)(Sub(about)
-                                   sAbout = about.labelProduct.Text
+                                   sAbout = about.labelProduct.Text & "|" & about.labelVersion.Text
                                    about.buttonOK.PerformClick()
                                End Sub)
         frm.menuHelpAbout.PerformClick()
@@ -151,7 +157,7 @@ Public Class JobTests
         WhenShown(Of Form)(Sub(browser) browser.CancelButton.PerformClick(), "Browse For Folder")
         frm.buttonSourceDirectoryRename.PerformClick()
 
-        Assert.Equal("TallaLia mp3 Toolbox", sAbout)
+        Assert.Equal("Soundware mp3Toolbox|Version 1.0.0", sAbout)
         Assert.Equal("", frm.textboxSourceRenameDirectory.Text)
         frm.Dispose()
     End Sub

@@ -2072,7 +2072,7 @@ Public Class InnoTag
         _FullFileExtension = fromfile.Extension
         id3Tag.Link(_FullFileName)
 
-        If _NEWArtist.Trim = "" And _NEWAlbum.Trim = "" And _NEWSongName = "" Then
+        If _NEWArtist.Trim = "" And _NEWAlbum.Trim = "" And _NEWSongName.Trim = "" Then
             id3Tag.StripV1Tag()
         Else
             'savings the ID3 tags for both the new tags
