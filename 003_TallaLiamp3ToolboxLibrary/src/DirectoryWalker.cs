@@ -146,9 +146,11 @@ namespace TallaLia.mp3Toolbox.Library
                            if( bCancel )
                               break;
                         }
-                        // bCancel is shared by ref, so a cancel deep down makes later DoWalk calls
-                        // return at once.
+                        // bCancel is shared by ref, so a cancel deep down ends this folder's
+                        // loop too, before the next subfolder is reported.
                         DoWalk( subDir, level+1, ref bCancel );
+                        if( bCancel )
+                           break;
                      }
                      catch{}
                   }
