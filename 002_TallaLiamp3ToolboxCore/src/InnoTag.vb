@@ -416,13 +416,12 @@ Public Class InnoTag
                             End If
 
                             bytTemp += 1
-
-                            If bytTemp > iValue Then
-                                iValue = bytTemp
-                                s = dd.ToString.Trim
-                            End If
                         End If
                     Next
+                    If bytTemp > iValue Then
+                        iValue = bytTemp
+                        s = dd.ToString.Trim
+                    End If
                     If s <> "" And bytTemp > 0 Then
                         NameSchemeVar = NameScheme.UserRule
                     End If
@@ -538,11 +537,12 @@ Public Class InnoTag
             If Not id3Tag.Artist Is Nothing Then
                 _oArtist = id3Tag.Artist.ToString.Trim
                 ' preceedingDash keeps only the part before a dash at index 5 or later, so a tag
-                ' value containing " - " adds no extra field. A missing or empty artist becomes
-                ' "Unknown".
-                If id3Tag.Artist.ToString <> "" Then regReturn = preceedingDash(FormatId3Tag(id3Tag.Artist.ToString)) Else regReturn = "Unknown"
+                ' value containing " - " adds no extra field. A missing artist, or one that cleans
+                ' up to nothing, becomes the "Artist" placeholder, which regExParser reads as
+                ' "Unknown"; FormatId3Tag would strip "Unknown" itself and leave the album first.
+                If FormatId3Tag(id3Tag.Artist.ToString) <> "" Then regReturn = preceedingDash(FormatId3Tag(id3Tag.Artist.ToString)) Else regReturn = "Artist"
             Else
-                regReturn = "Unknown"
+                regReturn = "Artist"
             End If
             If Not id3Tag.Album Is Nothing Then
                 _oAlbum = id3Tag.Album.ToString.Trim
@@ -557,6 +557,8 @@ Public Class InnoTag
                 If id3Tag.Title.ToString <> "" Then regReturn &= preceedingDash(FormatId3Tag(id3Tag.Title.ToString))
             End If
             regReturn = FormatId3Tag(regReturn)
+            ' The placeholder alone, from a tag with no artist, album or title, is no title.
+            If regReturn = "Artist" Then regReturn = ""
             'Parses the filename
             regExParser(regReturn)
             moveToID3Tag()
@@ -1206,7 +1208,7 @@ Public Class InnoTag
 
 
                 Dim regex As Regex
-                regex = New Regex("((^" & _NEWArtist & "\s)|(\s" & _NEWArtist & "\s))|(\s" & _Artist & "$)", RegexOptions.IgnoreCase)
+                regex = New Regex("((^" & _NEWArtist & "\s)|(\s" & _NEWArtist & "\s))|(\s" & _NEWArtist & "$)", RegexOptions.IgnoreCase)
                 MatchVariable = regex.Match(_NEWSongName)
                 If MatchVariable.Success = True Then
                     _NEWSongName = regex.Replace(_NEWSongName, "")
@@ -1215,13 +1217,13 @@ Public Class InnoTag
             End If
             Dim regexFeat As Regex
             Dim MatchSearchFeat As Match
-            regexFeat = New Regex("(ft|feat|featuring|ft)[.]?(?<feat>[^-(]*)(\s?(and)?)", RegexOptions.IgnoreCase)
+            regexFeat = New Regex("\b(ft|feat|featuring|ft)\b[.]?(?<feat>[^-()]*)(\s?(and)?)", RegexOptions.IgnoreCase)
 
             ' If the artist carries a "ft"/"feat" credit, the same credit is removed from the
-            ' title. "A ft B" with "Song ft B" keeps "Song".
+            ' title. "A ft B" with "Song ft B" keeps "Song", as "A (ft B)" with "Song (ft B)" does.
             MatchSearchFeat = regexFeat.Match(_NEWArtist)
             If MatchSearchFeat.Success = True Then
-                regexFeat = New Regex("(ft|feat|featuring|ft)[.]?\s*" & MatchSearchFeat.Groups("feat").Value.Trim() & "\s*(\s?(and|[,]\s)?)", RegexOptions.IgnoreCase)
+                regexFeat = New Regex("[(]?\b(ft|feat|featuring|ft)\b[.]?\s*" & MatchSearchFeat.Groups("feat").Value.Trim() & "[)]?\s*(\s?(and|[,]\s)?)", RegexOptions.IgnoreCase)
 
                 MatchSearchFeat = regexFeat.Match(_NEWSongName)
                 If MatchSearchFeat.Success = True Then
@@ -1586,7 +1588,7 @@ Public Class InnoTag
         End If
 
         'Handles above cases
-        strDATE = "(\s-\s|\s)((?<cdno>\d{1,2})[.](?<trackno>(\d{2}|x{2})))"
+        strDATE = "(\s-\s|\s)((?<cdno>\d{1,2})[.](?<trackno>(\d{2}|x{2})))(?![.]\d)"
         regChck = New Regex(strDATE)
         MatchVariable = regChck.Match(NewTag)
 
@@ -1626,9 +1628,9 @@ Public Class InnoTag
         ArrST(1) = "\b[(]?(?<dateinfo>(?<part1>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))(\s*-\s*)(?<part2>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))(\s*-\s*)(?<part3>\d{4}))\s*[)]?"
         ArrST(2) = "\b[(]?(?<dateinfo>(?<part1>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))(\s)(?<part2>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))(\s)(?<part3>\d{4}))\s*[)]?"
         ArrST(3) = "\b[(]?(?<dateinfo>(?<part1>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))([.])(?<part2>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))([.])(?<part3>\d{4}))\s*[)]?"
-        ArrST(4) = "\b[(]?(?<dateinfo>(?<part3>\d{4})(\s*-\s*)(?<part1>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))(\s*-\s*)(?<part2>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec))))\s*[)]?"
-        ArrST(5) = "\b[(]?(?<dateinfo>(?<part3>\d{4})(\s)(?<part1>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))(\s)(?<part2>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec))))\s*[)]?"
-        ArrST(6) = "\b[(]?(?<dateinfo>(?<part3>\d{4})([.])(?<part1>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))([.])(?<part2>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec))))\s*[)]?"
+        ArrST(4) = "\b[(]?(?<dateinfo>(?<part3>\d{4})(\s*-\s*)(?<part2>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))(\s*-\s*)(?<part1>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec))))\s*[)]?"
+        ArrST(5) = "\b[(]?(?<dateinfo>(?<part3>\d{4})(\s)(?<part2>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))(\s)(?<part1>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec))))\s*[)]?"
+        ArrST(6) = "\b[(]?(?<dateinfo>(?<part3>\d{4})([.])(?<part2>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))([.])(?<part1>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec))))\s*[)]?"
         ArrST(7) = "\b[(]?(?<dateinfo>(?<part1>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))(\s*-\s*)(?<part2>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))(\s*-\s*)(?<part3>\d{2}))\s*[)]?"
         ArrST(8) = "\b[(]?(?<dateinfo>(?<part1>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))(\s)(?<part2>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))(\s)(?<part3>\d{2}))\s*[)]?"
         ArrST(9) = "\b[(]?(?<dateinfo>(?<part1>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))([.])(?<part2>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))([.])(?<part3>\d{2}))\s*[)]?"
@@ -1678,14 +1680,18 @@ Public Class InnoTag
 
                 ' With day and month both known, a real Date is built. A middle field over 12 must
                 ' be the day, so "12.25.2004" becomes 25 December 2004 and "15.06.1998" becomes 15
-                ' June 1998. An impossible day such as 31.02.2004 makes the Date constructor
-                ' throw.
+                ' June 1998. A triple that is no calendar date, such as 31.02.2004, is not taken
+                ' as a date and stays in the name.
                 If Val(strYear) > 0 And Val(strMonth) > 0 Then
-                    If strMonth > 12 Then
-                        date3 = New Date(strDay, strYear, strMonth)
-                    Else
-                        date3 = New Date(strDay, strMonth, strYear)
-                    End If
+                    Try
+                        If strMonth > 12 Then
+                            date3 = New Date(strDay, strYear, strMonth)
+                        Else
+                            date3 = New Date(strDay, strMonth, strYear)
+                        End If
+                    Catch ex As ArgumentOutOfRangeException
+                        Exit For
+                    End Try
 
                     _isLive = formatDate(date3)
                 Else
@@ -1834,8 +1840,8 @@ Public Class InnoTag
                     If tempStringHolder <> "" Then
                         tempStringHolder &= ", "
                     End If
-                    tempStringHolder = bExtraData.Groups("extraSongData").Value.Trim()
-                    _SongName = bExtraRegex.Replace(_SongName, "")
+                    tempStringHolder &= bExtraData.Groups("extraSongData").Value.Trim()
+                    _SongName = bExtraRegex.Replace(_SongName, "", 1)
                 End If
             Loop Until bExtraData.Success = False
             If tempStringHolder <> "" Then
@@ -1886,21 +1892,21 @@ Public Class InnoTag
                 _Album = ""
             End If
 
-            'Finds instance of FT. or similar in the New Artist name and removes it
+            'Finds instance of FT. or similar in the parsed artist name and removes it from the title
             'Jan 2007 Added to solve issues with artist A - something ft B
 
             Dim bfeat As Match
             Dim bfeatExp As String
             Dim bfeatRegex As Regex
-            bfeatExp = "(ft|feat|featuring|ft)[.]?(?<feat>[^-(]*)(\s?(and)?)"
+            bfeatExp = "\b(ft|feat|featuring|ft)\b[.]?(?<feat>[^-()]*)(\s?(and)?)"
             bfeatRegex = New Regex(bfeatExp, RegexOptions.IgnoreCase)
-            bfeat = bfeatRegex.Match(_NEWArtist)
+            bfeat = bfeatRegex.Match(_Artist)
             If bfeat.Success = True Then
-                bfeatExp = "(ft|feat|featuring|ft)[.]?\s*" & bfeat.Groups("feat").Value.Trim() & "\s*(\s?(and|[,]\s)?)"
+                bfeatExp = "[(]?\b(ft|feat|featuring|ft)\b[.]?\s*" & bfeat.Groups("feat").Value.Trim() & "[)]?\s*(\s?(and|[,]\s)?)"
                 bfeatRegex = New Regex(bfeatExp, RegexOptions.IgnoreCase)
-                bfeat = bfeatRegex.Match(_NEWSongName)
+                bfeat = bfeatRegex.Match(_SongName)
                 If bfeat.Success = True Then
-                    _NEWSongName = bfeatRegex.Replace(_NEWSongName, "").Trim
+                    _SongName = bfeatRegex.Replace(_SongName, "").Trim
                 End If
             End If
 
@@ -1913,7 +1919,7 @@ Public Class InnoTag
 
             ' <track no>.<filename>.mp3...
             ' added to check it as na artist name only has title, no 001, 002 no nothing
-            If _SongName.Length <= 3 And Val(_SongName) = 0 Then _SongName = _Album : _Album = ""
+            If _SongName.Length <= 3 And Val(_SongName) = 0 And Not Regex.IsMatch(_SongName, "\p{L}") Then _SongName = _Album : _Album = ""
         End If
     End Sub
 
@@ -2127,7 +2133,7 @@ Public Class InnoTag
         Dim i As Byte
         If _FilenameText = "" Then Return False
         If _NEWisLive.Trim <> "" Then
-            _NEWSongName = _NEWSongName & " (" & _NEWisLive & ")"
+            _NEWSongName = _NEWSongName & " " & _NEWisLive
         End If
 
         'Saves the ID3 tag to the inline variable
@@ -2141,7 +2147,7 @@ Public Class InnoTag
 
         'Renaming section added
         'Since we changed the Filename to the Filename w/o extension, we add it here
-        If _NewFileName.Trim <> _FilenameText.Trim Then
+        If _NewFileName.Trim & _FullFileExtension <> _FilenameText.Trim Then
             _bFileWasRenamed = True
             ' 245 characters leave room for a "(n) " prefix and the extension: 4 + 245 + 4 for
             ' ".mp3" is 253, under 255.
@@ -2230,7 +2236,7 @@ Public Class InnoTag
         _NewFileName = _FilenameText
 
         If _NEWisLive <> "" Then
-            _NEWSongName = _NEWSongName & " (" & _NEWisLive & ")"
+            _NEWSongName = _NEWSongName & " " & _NEWisLive
         End If
 
         'Saves the ID3 tag to the inline variable
@@ -2261,7 +2267,7 @@ Public Class InnoTag
 
         'Renaming section added
         'Since we changed the Filename to the Filename w/o extension, we add it here
-        If _NewFileName.Trim <> fromFile.Name.Trim Then
+        If _NewFileName.Trim & _FullFileExtension <> fromFile.Name.Trim Then
             _bFileWasRenamed = True
             If _NewFileName.Length > 245 Then
                 _NewFileName = _NewFileName.Substring(0, 245)

@@ -45,11 +45,12 @@ Public Class RegistryOperations
     Public Sub LoadRegistryValues()
         Dim CurrentUser As RegistryKey = Registry.CurrentUser
         Dim objSoftwareKey As RegistryKey
+        Dim objTallaLiaKey, objmp3ToolboxKey, objDBRegistryKey, objServiceInfo As RegistryKey
 
         objSoftwareKey = CurrentUser.OpenSubKey("SOFTWARE")
         Try
-            Dim objTallaLiaKey As RegistryKey = objSoftwareKey.OpenSubKey("TallaLia")
-            Dim objmp3ToolboxKey As RegistryKey = _
+            objTallaLiaKey = objSoftwareKey.OpenSubKey("TallaLia")
+            objmp3ToolboxKey = _
                     objTallaLiaKey.OpenSubKey("mp3Toolbox")
             Dim encEncryption As New StringEncryptionProvider
             Dim sDelimiter(0) As Char
@@ -57,7 +58,7 @@ Public Class RegistryOperations
             sDelimiter(0) = "|"
 
             'Open the Database Information subkey
-            Dim objDBRegistryKey As RegistryKey = _
+            objDBRegistryKey = _
                 objmp3ToolboxKey.OpenSubKey("Database Information")
 
             'Load database type
@@ -111,7 +112,7 @@ Public Class RegistryOperations
 
             'Open Service information subkey
 
-            Dim objServiceInfo As RegistryKey = objmp3ToolboxKey.OpenSubKey("Service Information")
+            objServiceInfo = objmp3ToolboxKey.OpenSubKey("Service Information")
             Dim sPaths As String = objServiceInfo.GetValue("PathsToWatch").ToString
 
             ' Blank or whitespace-only text leaves _sDirectories as it was rather than clearing
@@ -172,13 +173,14 @@ Public Class RegistryOperations
                     "<ENCRYPTION_PASSPHRASE>", _
                     "<ENCRYPTION_IV_PHRASE>")
 
-            objDBRegistryKey.Close()
-            objmp3ToolboxKey.Close()
-            objTallaLiaKey.Close()
-            objSoftwareKey.Close()
-            CurrentUser.Close()
-
         Catch
+
+        Finally
+            ' The keys opened before a failed read are closed too.
+            For Each objKey As RegistryKey In New RegistryKey() {objServiceInfo, objDBRegistryKey, objmp3ToolboxKey, objTallaLiaKey, objSoftwareKey}
+                If Not objKey Is Nothing Then objKey.Close()
+            Next
+            CurrentUser.Close()
 
         End Try
 
@@ -278,6 +280,7 @@ Public Class RegistryOperations
         objmp3ToolboxKey.SetValue("Logging", _csLogging.ToString)
 
         objDBRegistryKey.Close()
+        objServiceInfoKey.Close()
         objmp3ToolboxKey.Close()
         objTallaLiaKey.Close()
         objSoftwareKey.Close()

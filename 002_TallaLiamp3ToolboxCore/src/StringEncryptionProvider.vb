@@ -10,7 +10,7 @@ Imports System.Text
 Public Class StringEncryptionProvider
 
 	Public Function EncryptString(ByVal InputString As String, _
-                 ByVal PassPhrase As String, Optional ByVal IVString As String = Nothing) _
+                 ByVal PassPhrase As String, Optional ByVal IVString As String = "") _
                  As String
 
 		Dim i As Integer

@@ -11,11 +11,11 @@ Public Class InnoTagTests
     Private Shared Function Proposed(ByVal sName As String, Optional ByVal reg As RegistryOperations = Nothing, _
                                      Optional ByVal sArtist As String = Nothing, Optional ByVal sTitle As String = "", _
                                      Optional ByVal sAlbum As String = "", Optional ByVal rules() As CustomRenameType = Nothing, _
-                                     Optional ByVal sFormat As String = Nothing) As String
+                                     Optional ByVal sFormats() As String = Nothing) As String
         Dim sFolder As String = Path.Combine(NewFolder(), "Various")
         Directory.CreateDirectory(sFolder)
         Dim sFile As String = WriteMp3(sFolder, sName, sArtist, sTitle, sAlbum)
-        Dim alFormats As ArrayList = If(sFormat Is Nothing, Nothing, New ArrayList From {sFormat})
+        Dim alFormats As ArrayList = If(sFormats Is Nothing, Nothing, New ArrayList(sFormats))
         Dim itTag As New InnoTag(New FileInfo(sFile), rules, Nothing, alFormats, reg)
         itTag.init()
         Return itTag.NEWFilename
@@ -41,6 +41,11 @@ Public Class InnoTagTests
     <InlineData("moby vol 2 - 05 - porcelain.mp3", "Moby (VOL02) - 05 - Porcelain.mp3")>
     <InlineData("moby cd1 - 05 - porcelain.mp3", "Moby (CD01) - 05 - Porcelain.mp3")>
     <InlineData("sasha live at fabric 15 06 2004.mp3", "Sasha - Live @ Fabric (06.15.2004).mp3")>
+    <InlineData("sasha live at fabric 15.06.2004.mp3", "Sasha - Live @ Fabric (06.15.2004).mp3")>
+    <InlineData("sasha live at fabric 2004.06.05.mp3", "Sasha - Live @ Fabric (06.05.2004).mp3")>
+    <InlineData("queen - bijou 31 02 2004.mp3", "Queen - Bijou 31 02 2004.mp3")>
+    <InlineData("queen - bijou (live) (remix).mp3", "Queen - Bijou (Live, Remix).mp3")>
+    <InlineData("queen - sun.mp3", "Queen - Sun.mp3")>
     Public Sub NamesFollowTheirScheme(ByVal sName As String, ByVal sExpected As String)
         Assert.Equal(sExpected, Proposed(sName))
     End Sub
@@ -55,19 +60,28 @@ Public Class InnoTagTests
         Assert.Equal(sExpected, Proposed("sasha - live @ fabric 15-06-2004.mp3", reg))
     End Sub
 
-    ' A format that names a field the file lacks (here the album) is passed over.
+    ' A format that names a field the file lacks (here the album) is passed over, even when it
+    ' names more fields than the next.
     <Theory>
     <InlineData("%TRACKNO% %-% %TITLE% (%ARTIST%)", "05 - Innuendo (Queen).mp3")>
     <InlineData("%PARENTDIR% %-% %TITLE%", "Various - Innuendo.mp3")>
     <InlineData("%ALBUM% %-% %TITLE%", "Queen - 05 - Innuendo.mp3")>
-    Public Sub AUserFormatBuildsTheName(ByVal sFormat As String, ByVal sExpected As String)
-        Assert.Equal(sExpected, Proposed("05 - queen - innuendo.mp3", sFormat:=sFormat))
+    <InlineData("%ARTIST% %-% %ALBUM% %-% %TITLE%|%TITLE%", "Innuendo.mp3")>
+    Public Sub AUserFormatBuildsTheName(ByVal sFormats As String, ByVal sExpected As String)
+        Assert.Equal(sExpected, Proposed("05 - queen - innuendo.mp3", sFormats:=sFormats.Split("|"c)))
     End Sub
 
     <Fact>
     Public Sub TheTagOrTheNameFillsWhatTheOtherLacks()
         Assert.Equal("Queen - 01 - Bijou.mp3", Proposed("track01.mp3", sArtist:="Queen", sTitle:="Bijou", sAlbum:="Innuendo"))
         Assert.Equal("Queen - Bijou.mp3", Proposed("queen - bijou.mp3", sArtist:="", sTitle:="Bijou"))
+        Assert.Equal("Various - Bijou.mp3", Proposed("x.mp3", sArtist:="", sTitle:="Bijou", sAlbum:="Innuendo"))
+    End Sub
+
+    <Fact>
+    Public Sub AFeaturedCreditOfTheArtistLeavesTheTitle()
+        Assert.Equal("Moby (Feat. Gwen) - South Side.mp3", Proposed("x.mp3", sArtist:="Moby (feat. Gwen)", sTitle:="South Side (feat. Gwen)"))
+        Assert.Equal("Taylor Swift - Afterglow.mp3", Proposed("x.mp3", sArtist:="Taylor Swift", sTitle:="Afterglow"))
     End Sub
 
     <Fact>

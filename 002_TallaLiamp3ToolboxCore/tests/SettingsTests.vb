@@ -43,6 +43,8 @@ Public Class SettingsTests
 
         Assert.Equal("pässword", provider.DecryptString(sHex, "phrase", "vector"))
         Assert.ThrowsAny(Of Exception)(Function() provider.DecryptString(sHex, "other", "vector"))
+        ' Without an IV phrase, the IV is that of an empty one.
+        Assert.Equal("pässword", provider.DecryptString(provider.EncryptString("pässword", "phrase"), "phrase", ""))
     End Sub
 
 End Class
