@@ -495,11 +495,12 @@ Public Class frmMain
 		'	</FormatRename>
 		'</xml>
 
+		Dim xtrReader As XmlTextReader = Nothing
 		Try
 			If File.Exists(sFilename) Then
 				Dim i, iTemp As Int32
 				Dim sTemp As String
-				Dim xtrReader As XmlTextReader = New XmlTextReader(sFilename)
+				xtrReader = New XmlTextReader(sFilename)
 				' With no resolver, external DTDs and entities referenced by the file are not
 				' fetched.
 				xtrReader.XmlResolver = Nothing
@@ -609,6 +610,7 @@ Public Class frmMain
 				xtrReader.Close()
 			End If
 		Catch ex As Exception
+			If Not xtrReader Is Nothing Then xtrReader.Close()
 			MessageBox.Show(ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 	End Sub
@@ -739,9 +741,10 @@ Public Class frmMain
 		'	</RenameUndo>
 		'</xml>
 
+		Dim xtrReader As XmlTextReader = Nothing
 		Try
 			Dim i, iTemp As Int32
-			Dim xtrReader As XmlTextReader = New XmlTextReader(sFilename)
+			xtrReader = New XmlTextReader(sFilename)
 			xtrReader.XmlResolver = Nothing
 
 			' <xml>
@@ -816,6 +819,8 @@ Public Class frmMain
 			xtrReader.ReadEndElement()
 		Catch ex As Exception
 			MessageBox.Show(ex.Message, "Error!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+		Finally
+			If Not xtrReader Is Nothing Then xtrReader.Close()
 		End Try
 	End Sub
 

@@ -78,11 +78,11 @@ Public Class frmOptions
                         _regAllValuesTemp.SQLUserPassword = textboxSQLPassword.Text.Trim
                     Else
                         MessageBox.Show("The database user and password must not be empty!", "An Error Occurred", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Return False
                     End If
                 End If
-                ' Server name and directory are saved even when the SQL credentials check above
-                ' fails. The Access path and name are cleared, so only one database type keeps a
-                ' stored location.
+                ' The Access path and name are cleared, so only one database type keeps a stored
+                ' location.
                 _regAllValuesTemp.SQLServerName = textboxSQLServerName.Text.Trim
                 _regAllValuesTemp.SQLDirectory = textboxSQLDirectory.Text.Trim
                 _regAllValuesTemp.DatabasePath = ""
@@ -111,9 +111,9 @@ Public Class frmOptions
         _regAllValuesTemp.EnableReadOnlyRemove = checkRenameRemove.Checked
         _regAllValuesTemp.EnableReadOnlyAdd = checkRenameAdd.Checked
         _regAllValuesTemp.PreferID3 = checkPreferID3.Checked
-        ' Needs SelectedIndex >= 0. Load sets it with FindStringExact, which gives -1 when the
-        ' stored format is not one of the four Designer items.
-        _regAllValuesTemp.DateFormat = CType(comboboxDateFormat.Items.Item(comboboxDateFormat.SelectedIndex), String)
+        ' Load sets SelectedIndex with FindStringExact, which gives -1 when the stored format is
+        ' not one of the four Designer items; the stored format is then kept.
+        If comboboxDateFormat.SelectedIndex > -1 Then _regAllValuesTemp.DateFormat = CType(comboboxDateFormat.Items.Item(comboboxDateFormat.SelectedIndex), String)
 
     End Sub
 
@@ -304,7 +304,8 @@ Public Class frmOptions
 
     Private Sub buttonSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonSelect.Click
         If openFileDialogSelectAccess.ShowDialog() = DialogResult.OK Then
-            textboxDatabaseName.Text = openFileDialogSelectAccess.FileName
+            textboxDatabasePath.Text = IO.Path.GetDirectoryName(openFileDialogSelectAccess.FileName)
+            textboxDatabaseName.Text = IO.Path.GetFileName(openFileDialogSelectAccess.FileName)
         End If
     End Sub
 
@@ -316,12 +317,12 @@ Public Class frmOptions
 
         If textboxSQLServerName.Text.Trim.Length > 0 Then
             If _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.authWindows Then
-                ' Connects to master because MusicCatalog may not exist yet. Server name and
-                ' credentials come from the values last saved by OK or Apply, not from the text
-                ' boxes. The data directory, in contrast, is read straight from its text box.
-                strConnection = "Data Source=" & _regAllValuesTemp.SQLServerName & ";Initial Catalog=master;Integrated Security=SSPI;"
+                ' Connects to master because MusicCatalog may not exist yet. Server name, credentials
+                ' and data directory are read straight from their text boxes, so a database can be
+                ' created before OK or Apply.
+                strConnection = "Data Source=" & textboxSQLServerName.Text.Trim & ";Initial Catalog=master;Integrated Security=SSPI;"
             ElseIf _regAllValuesTemp.SelectedAuthenticationType = Core.AuthenticationType.authSQL Then
-                strConnection = "Data Source=" & _regAllValuesTemp.SQLServerName & ";Initial Catalog=master;User ID=" & _regAllValuesTemp.SQLUserID & ";Password=" & _regAllValuesTemp.SQLUserPassword & ";"
+                strConnection = "Data Source=" & textboxSQLServerName.Text.Trim & ";Initial Catalog=master;User ID=" & textboxSQLUserId.Text.Trim & ";Password=" & textboxSQLPassword.Text.Trim & ";"
             End If
             ' An existing MusicCatalog is dropped with all its data before it is created again.
             strDatabase = "IF EXISTS (SELECT name FROM master.dbo.sysdatabases WHERE name = N'MusicCatalog')" & Environment.NewLine & vbTab & "DROP DATABASE [MusicCatalog]"

@@ -77,7 +77,11 @@ Public Class frmReporting
     End Sub
 
     Public Sub WaitCallback(ByVal state As Object)
-        Me._wsBugReporting.Init()
+        ' Init only wakes the service: one out of reach must not end the program from this thread.
+        Try
+            Me._wsBugReporting.Init()
+        Catch
+        End Try
     End Sub
 
     Private Sub buttonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonCancel.Click

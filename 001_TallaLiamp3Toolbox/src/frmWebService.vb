@@ -89,7 +89,11 @@ Partial Public Class frmWebService
     ''' Runs on a thread-pool thread, so the form opens without waiting for the service.
     ''' </summary>
     Sub WaitCallback(ByVal state As Object)
-        _wsMP3Toolbox.Init()
+        ' Init only wakes the service: one out of reach must not end the program from this thread.
+        Try
+            _wsMP3Toolbox.Init()
+        Catch
+        End Try
     End Sub
 
     Private Sub linkPrivacy_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles linkPrivacy.LinkClicked

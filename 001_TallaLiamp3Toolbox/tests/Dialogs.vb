@@ -7,12 +7,12 @@ Imports System.Reflection
 Friend Module Dialogs
 
     ''' <summary>
-    ''' Answers the first dialog of type T, with that title where one is given, that shows.
+    ''' Answers the first dialog of type T, with one of those titles where any are given, that shows.
     ''' </summary>
-    Friend Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T), Optional ByVal sTitle As String = Nothing)
+    Friend Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T), ByVal ParamArray asTitles As String())
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) sTitle Is Nothing OrElse f.Text = sTitle)
+                                   Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) asTitles.Length = 0 OrElse asTitles.Contains(f.Text))
                                    If frm IsNot Nothing AndAlso frm.Visible Then
                                        timer.Dispose()
                                        answer(frm)
@@ -22,15 +22,15 @@ Friend Module Dialogs
     End Sub
 
     ''' <summary>
-    ''' Closes the message box with that title when it shows, and keeps its text.
+    ''' Closes the message box with one of those titles when it shows, and keeps its text.
     ''' </summary>
-    Friend Function WhenMessageShown(ByVal sTitle As String) As List(Of String)
+    Friend Function WhenMessageShown(ByVal ParamArray asTitles As String()) As List(Of String)
         Dim asMessages As New List(Of String)
         WhenShown(Of Form)(Sub(box)
                                ' Mono's message box draws its text, kept in a field of its own.
                                asMessages.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
                                box.Close()
-                           End Sub, sTitle)
+                           End Sub, asTitles)
         Return asMessages
     End Function
 

@@ -33,6 +33,31 @@ Public Class OptionsTests
         Dim reg As RegistryOperations = frm.RegistryInfo
         Assert.Equal(New Object() {False, CheckState.Indeterminate, "YYYY.MM.DD", True, False},
                      New Object() {reg.EnablePreview, reg.Logging, reg.DateFormat, reg.EnableUndo, reg.PreferID3})
+
+        ' OK refuses SQL authentication without a user and keeps the dialog open; a stored date
+        ' format that is none of the list's is kept.
+        reg.DateFormat = ""
+        Dim asRefused As List(Of String) = Nothing
+        Dim bStillOpen As Boolean
+        Dim exSave As Exception = Nothing
+        EditOptions(frm, Sub(options)
+                             options.optSQLAuthentication.Checked = True
+                             asRefused = WhenMessageShown("An Error Occurred")
+                             options.buttonOK.PerformClick()
+                             bStillOpen = options.Visible
+                             options.textboxSQLUserId.Text = "sa"
+                             options.textboxSQLPassword.Text = "secret"
+                             Try
+                                 options.buttonOK.PerformClick()
+                             Catch ex As Exception
+                                 exSave = ex
+                                 options.buttonCancel.PerformClick()
+                             End Try
+                         End Sub)
+        Assert.Equal({"The database user and password must not be empty!"}, asRefused)
+        Assert.True(bStillOpen)
+        Assert.Null(exSave)
+        Assert.Equal(New Object() {"sa", ""}, New Object() {frm.RegistryInfo.SQLUserID, frm.RegistryInfo.DateFormat})
     End Sub
 
     ''' <summary>
