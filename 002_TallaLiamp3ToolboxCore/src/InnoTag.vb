@@ -218,7 +218,6 @@ Public Class InnoTag
     ''' </summary>
     Public Sub New(ByVal fiFile As FileInfo, ByVal customRename() As CustomRenameType, ByVal alFormatOriginal As ArrayList, ByVal alFormatRename As ArrayList, ByVal regAllValues As RegistryOperations)
         _customRenameTemp = customRename 'passes the whole customname rules... gotta parse them
-        Dim bReturn As Boolean
         'Added 21/04/04
         Dim mp3HeaderTemp As New Library.MP3Header
         If regAllValues Is Nothing Then
@@ -282,7 +281,7 @@ Public Class InnoTag
         If _ParentDir.Length = 1 Then _ParentDir &= _ParentDir
 
         'Retrieves ID3 Info of the File itself
-        bReturn = mp3HeaderTemp.ReadMP3Information(fiFile.FullName, False)
+        mp3HeaderTemp.ReadMP3Information(fiFile.FullName, False)
 
         'Gets the fullfilename
         _FullFileName = fiFile.FullName
@@ -291,7 +290,7 @@ Public Class InnoTag
         id3Tag.Link(_FullFileName)
 
         'Gets filename of the file
-        _FilenameText = mp3HeaderTemp.strFileName.ToString
+        _FilenameText = mp3HeaderTemp.strFileName
         ' Doubled apostrophes in the file name are reduced to one.
         _FilenameText = _FilenameText.Replace("''", "'")
     End Sub
@@ -333,7 +332,6 @@ Public Class InnoTag
         Dim strTempLine As String
         Dim regex As Regex
         Dim dd As Object
-        Dim iIndex As Byte
 
         If Not _alFormatRename Is Nothing Then
             If _alFormatRename.Count > 0 Then
@@ -843,8 +841,6 @@ Public Class InnoTag
         While tmpStr <> tmpStr.Replace("--", "-")
             tmpStr = tmpStr.Replace("--", "-")
         End While
-
-        Dim iLen As Integer
 
         ' The longer "UNKNOWN ARTIST" is tried before "UNKNOWN" so it is removed whole. Each pass
         ' removes only the first occurrence of each, ignoring case.
@@ -1418,9 +1414,7 @@ Public Class InnoTag
 
 
         Dim MatchVariable As Match
-        Dim regEXPRN As String
         Dim ArrST() As String 'String Array used for date preparse tests per expression
-        Dim tempRegexpression1 As String
         Dim Pos As Byte
         Dim letterFound As Byte
         Dim i As Byte
@@ -1429,7 +1423,6 @@ Public Class InnoTag
         Dim strValue As String
         Dim strtempTracks As String 'added 14/03/04
         Dim strCDno As String
-        Dim strVOLno As String
         Dim strcontrolchar As String
         Dim strParent As String
         Dim strpartnumber As String
@@ -1441,7 +1434,6 @@ Public Class InnoTag
         Dim pattern As String = ""
 
         'Changes in logic for file the program parsing
-        Dim strArtist As String 'Holds the name of the artist
         ' Parses for the wholetags that can be found in the filename
         iValue = 0
         iValue2 = NewTag
@@ -1637,13 +1629,8 @@ Public Class InnoTag
         'Text ()
         ArrST(10) = "\b[(]?(?<dateinfo>(?<part1>(\d{1,2}|x{2}|(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec)))(?<part2>(Jan|Feb|Mar|Apr|May|Jun|Jul|Aug|Sep|Oct|Nov|Dec))(?<part3>\d{2}))\s*[)]?"
 
-        Dim strYear As String, strMonth As String, strDay As String, strTemp As String
+        Dim strYear As String, strMonth As String, strDay As String
         Dim date3 As Date
-        Dim MatchDate As Match
-        Dim iA As Byte
-        Dim dateRegEx As Regex
-        Dim dateRegEx2 As Regex
-        Dim dateRegEx3 As Regex
         ' The first date pattern that matches wins, so the four-digit-year forms (1 to 6) are
         ' tried before the two-digit ones (7 to 10). Otherwise pattern 9 would read "12.05.2004"
         ' as "12.05.20".
@@ -1992,7 +1979,6 @@ Public Class InnoTag
         Dim iPos As Integer
         Dim strReplace(7) As String
         Dim strReturn As String = ""
-        Dim j As Byte
 
 
         'Whatever is at strReplace is the return of the matching criteria defined in the method
@@ -2017,7 +2003,6 @@ Public Class InnoTag
         strtemp = regReturn
         strReturn = ""
         Dim blnFound As Boolean
-        Dim iPos2 As Byte
         Do
             strtemp = strtemp.Trim
             If strtemp = "" Then Exit Do

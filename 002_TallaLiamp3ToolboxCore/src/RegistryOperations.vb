@@ -128,7 +128,7 @@ Public Class RegistryOperations
             _sEmailAddress = objmp3ToolboxKey.GetValue("EmailAddress").ToString
             _sSerialNumber = objmp3ToolboxKey.GetValue("SerialNumber").ToString
             _sCustomRenamePath = _
-                CStr(objmp3ToolboxKey.GetValue("CustomRenameTypePath").ToString)
+                objmp3ToolboxKey.GetValue("CustomRenameTypePath").ToString
 
             _sDateFormat = objmp3ToolboxKey.GetValue("DateFormat").ToString
 
