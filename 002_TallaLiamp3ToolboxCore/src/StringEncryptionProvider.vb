@@ -1,4 +1,3 @@
-Imports System.ComponentModel
 Imports System.IO
 Imports System.Security.Cryptography
 Imports System.Text
@@ -15,8 +14,7 @@ Public Class StringEncryptionProvider
 
 		Dim i As Integer
 		Dim RM As New RijndaelManaged
-		Dim HashProvider1 As New MD5CryptoServiceProvider
-		Dim HashProvider2 As New SHA1CryptoServiceProvider
+		Dim HashProvider As New MD5CryptoServiceProvider
 		Dim CryptoStream As CryptoStream
 		Dim StringStream As MemoryStream
 		Dim InputBytes() As Byte
@@ -25,11 +23,11 @@ Public Class StringEncryptionProvider
 		InputBytes = System.Text.Encoding.UTF8.GetBytes(InputString)
 
 		' MD5 yields 16 bytes, so both key and IV are 128 bits, matching the default block size.
-		RM.Key = HashProvider1.ComputeHash( _
+		RM.Key = HashProvider.ComputeHash( _
                       System.Text.Encoding.ASCII.GetBytes(PassPhrase))
 
 		' CALCULATE INITIALIZATION VECTOR
-		RM.IV = HashProvider1.ComputeHash( _
+		RM.IV = HashProvider.ComputeHash( _
                       System.Text.Encoding.ASCII.GetBytes(IVString))
 
 		RM.Mode = CipherMode.CBC
@@ -82,13 +80,11 @@ Public Class StringEncryptionProvider
 
         RM.Mode = CipherMode.CBC
 
-        Dim Converter As New ByteConverter
         Dim i As Integer
         ' Reads the hex back two characters per byte, so 32 characters fill indices 0 to 15.
         For i = 0 To CInt(InputString.Length / 2 - 1)
             Dim x As Integer = Convert.ToInt32(InputString.Substring(i * 2, 2), 16)
-            InputBytes(i) = 0
-            InputBytes(i) = CType(Converter.ConvertTo(x, GetType(Byte)), Byte)
+            InputBytes(i) = CByte(x)
         Next
 
         ' DECRYPT THE STRING
