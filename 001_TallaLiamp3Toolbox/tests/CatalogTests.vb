@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 
 ''' <summary>
-''' Jobs 5, 7 and 8: the SQL Server catalog, against the SQL Server stand-in that the test command
+''' The SQL Server catalog, against the SQL Server stand-in that the test command
 ''' starts (TOOLBOX_SQL_SERVER holds its server name), and the Access database.
 ''' </summary>
 Public Class CatalogTests

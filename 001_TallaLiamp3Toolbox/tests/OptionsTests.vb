@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 6, 15 and 16: Tools > Options, the service folders, and the settings saved at exit.
+''' Tools > Options, the service folders, and the settings saved at exit.
 ''' </summary>
 Public Class OptionsTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 1: the licence proxy against the web-service stand-in, which the test command starts and
+''' The licence proxy against the web-service stand-in, which the test command starts and
 ''' reaches through http_proxy.
 ''' </summary>
 Public Class RegistrationTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 9: rules added, edited and deleted through frmRenameRules and frmCustomRename, kept in
+''' Rules added, edited and deleted through frmRenameRules and frmCustomRename, kept in
 ''' CustomRename.xml and applied by a rename.
 ''' </summary>
 Public Class RenameRulesTests

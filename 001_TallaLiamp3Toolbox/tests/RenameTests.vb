@@ -1,7 +1,7 @@
 Imports TallaLia.mp3Toolbox.Library
 
 ''' <summary>
-''' Jobs 2 and 3: renaming and tagging a folder, behind the licence check.
+''' Renaming and tagging a folder, behind the licence check.
 ''' </summary>
 Public Class RenameTests
 
