@@ -322,7 +322,6 @@ Public Class InnoTag
         'and we have only one item available (TrackNo)
 
         'This is now depending on the value above. Obviously...
-        Dim regEXPRN As String = ""
         Dim i As Byte
         Dim bRules As Byte
         Dim iValue As Short
@@ -1997,7 +1996,6 @@ Public Class InnoTag
         MatchingCriteria(7) = "parentdir"
         strReplace(7) = "(?<parentdir>[\w|\s|'|\.|\*]*)"
         Dim regReturn As String
-        Dim strcontinue As String = ""
         regReturn = text
         Dim strtemp As String = ""
         strtemp = regReturn
@@ -2054,7 +2052,6 @@ Public Class InnoTag
     Public Function undoMode(ByVal fromfile As FileInfo, ByVal toFile As String)
         'Added to call for rename function on the id3 tags
         'renames the file name based in the NEW says
-        Dim blnComment As String = ""
         Dim i As Byte
 
         'Loads the fullfilename into the mp3Header
@@ -2114,7 +2111,6 @@ Public Class InnoTag
     ''' title here.
     ''' </summary>
     Public Function rename() As Boolean
-        Dim blnComment As String = ""
         Dim i As Byte
         If _FilenameText = "" Then Return False
         If _NEWisLive.Trim <> "" Then
@@ -2177,7 +2173,6 @@ Public Class InnoTag
         'Added to call for rename function on the id3 tags
         'renames the file name based in the NEW says
 
-        Dim blnComment As String = ""
         Dim i As Integer
         Dim strAlbum As String = ""
         'Loads the fullfilename into the mp3Header
