@@ -208,7 +208,7 @@ Public Class frmMain
 	''' </summary>
 	Public Sub InsertFileIntoDatabase(ByVal fiFile As System.IO.FileInfo, ByVal iLevel As Int32, ByRef bCancel As Boolean)
 		Dim bmp3Header As Boolean
-		Dim asBackup As String = "unknown"
+		Dim asArtist As String = "unknown"
 		Dim asPath As String
 		Dim asTitle As String = "unknown"
 
@@ -237,7 +237,7 @@ Public Class frmMain
 			Try
 				' An empty artist or title is stored as "unknown".
 				If oTag.Artist <> "" Then
-					asBackup = oTag.Artist
+					asArtist = oTag.Artist
 				End If
 
 				If oTag.Title <> "" Then
@@ -251,7 +251,7 @@ Public Class frmMain
 				End If
 				_dbMP3Database.AddRow(mp3header.strFileName, Convert.ToInt32(mp3header.lngFileSize), _
 					mp3header.intBitRate, mp3header.intFrequency, mp3header.strMode, mp3header.strLengthFormatted, _
-					mp3header.intLength, asBackup, asTitle, oTag.Genre, asPath)
+					mp3header.intLength, asArtist, asTitle, oTag.Genre, asPath)
 				_iFileAddedCount = _iFileAddedCount + 1
 				labelAddedActual.Text = _iFileAddedCount.ToString
 				labelAddedActual.Refresh()
@@ -266,7 +266,7 @@ Public Class frmMain
 				End If
 				bCancel = True
 			Catch ex2 As Exception
-				MessageBox.Show("Error Message: " & ex2.Message.ToString, "An Error Occurred", MessageBoxButtons.OK, MessageBoxIcon.Error)
+				MessageBox.Show("Error Message: " & ex2.Message, "An Error Occurred", MessageBoxButtons.OK, MessageBoxIcon.Error)
 				If _regAllSuperID3.Logging <> CheckState.Unchecked Then
 					listboxLog.Items.Add("Did not add to catalog: " & fiFile.FullName)
 					listboxLog.Items.Add("Error message: " & ex2.Message)
@@ -289,9 +289,7 @@ Public Class frmMain
 	''' </summary>
 	Public Sub ProcessAllFileInfo(ByVal fiFile As System.IO.FileInfo, ByVal iLevel As Int32, ByRef bCancel As Boolean)
 		Dim bmp3Header As Boolean
-		Dim iRenameType As Integer = 0
 		Dim mp3header As New MP3Header
-		Dim oTag As ID3ComTag = New ID3ComTagClass
 
 		bmp3Header = mp3header.ReadMP3Information(fiFile.FullName, _regAllSuperID3.MP3Extension)
 		_lTimerEnd = DateTime.Now.Ticks()
@@ -299,7 +297,7 @@ Public Class frmMain
 		labelElapsedRenameTimeActual.Refresh()
 		labelCurrentSongNumberActual.Text = progressTotalRename.Value.ToString
 		labelCurrentSongNumberActual.Refresh()
-		labelCurrentFilenameActual.Text = fiFile.Name.ToString
+		labelCurrentFilenameActual.Text = fiFile.Name
 
 		If bmp3Header = True Then
 			Dim itTag As InnoTag = New InnoTag(fiFile, _customRename, _alFormatOriginal, _alFormatRename, _regAllSuperID3)

@@ -143,7 +143,6 @@ Public Class frmOptions
     Private Sub frmOptions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim sDirectory As String
-        Dim sDateFormats(3) As String
 
         ' Nothing stands for an empty folder list, so there is nothing to delete.
         If IsNothing(_regAllValuesTemp.ServiceDirectories) Then
@@ -297,7 +296,7 @@ Public Class frmOptions
             Catch ex As Exception
                 ' Any failure is only reported. Creating a database never changes the saved
                 ' settings.
-                MessageBox.Show("Error Message: " & ex.Message.ToString(), "An Error Occurred", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("Error Message: " & ex.Message, "An Error Occurred", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
     End Sub
@@ -340,7 +339,8 @@ Public Class frmOptions
             "SIZE = 1," & _
             "FILEGROWTH = 10%)"
             ' Column order must stay in step with the VALUES list in sp_InsertSong, which inserts
-            ' by position with no column list. The Access table at 239 uses the same order.
+            ' by position with no column list. buttonCreateAccessDatabase_Click builds the Access
+            ' table in the same order.
             strCreateTable = "CREATE TABLE [Songs] ([FileName] [nvarchar] (255) NULL ,[FileSize] [bigint] NULL ,[BitRate] [int] NULL ,[Frequency] [int] NULL ,[Mode] [nvarchar] (15) NULL ,[LengthFormatted] [nvarchar] (8) NULL ,[LengthInSeconds] [int] NULL ,[Artist] [nvarchar] (255) NULL ,[Title] [nvarchar] (255) NULL ,[Genre] [int] NULL ,[Directory] [nvarchar] (1024) NULL) ON [PRIMARY]"
 
             strInsertStoredProcedure = "CREATE PROCEDURE sp_InsertSong " & _
@@ -424,7 +424,7 @@ Public Class frmOptions
                 sqlConn.Close()
                 MessageBox.Show("Database created successfully!", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As SqlClient.SqlException
-                MessageBox.Show("Error Message: " & ex.Message.ToString(), "An Error Occurred", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("Error Message: " & ex.Message, "An Error Occurred", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 If sqlConn.State = ConnectionState.Open Then
                     sqlConn.Close()
                 End If
